@@ -1,0 +1,98 @@
+Imports System.Threading
+
+''' <summary>
+''' Starts the program as its start command does, My.Application on an STA thread of its own with
+''' its message loop, and lets the tests act on its windows from their own thread.
+''' </summary>
+Module Ui
+    Private ReadOnly StartLock As New Object
+    Private Program As frmSolitaire
+
+    ''' <summary>The window that My.Application opened at the start.</summary>
+    Function MainWindow() As frmSolitaire
+        SyncLock StartLock
+            If Program Is Nothing Then
+                Dim Starter As New Thread(Sub() Fast_Solitaire.My.MyApplication.Main(New String() {}))
+                Starter.IsBackground = True
+                Starter.SetApartmentState(ApartmentState.STA)
+                Starter.Start()
+                Do Until Application.OpenForms.Count > 0 AndAlso Application.OpenForms(0).IsHandleCreated
+                    Thread.Sleep(50)
+                Loop
+                Program = Application.OpenForms(0)
+                ' Load pumps messages once, so wait until the window shows, then a little more.
+                Do Until CBool(Program.Invoke(Function() Program.Visible))
+                    Thread.Sleep(50)
+                Loop
+                Thread.Sleep(500)
+            End If
+            Return Program
+        End SyncLock
+    End Function
+
+    ''' <summary>A further window, shown (so loaded) on the program's thread, alone on the screen.</summary>
+    Function NewWindow() As frmSolitaire
+        Return OnUi(Function()
+                        For Each Other As Form In Application.OpenForms
+                            Other.Hide()
+                        Next
+                        Dim Window As New frmSolitaire
+                        Window.Show()
+                        Window.tbAnimationSpeed.Value = 0
+                        Return Window
+                    End Function)
+    End Function
+
+    Function OnUi(Of T)(ByVal Work As Func(Of T)) As T
+        Return CType(MainWindow().Invoke(Work), T)
+    End Function
+
+    Sub OnUi(ByVal Work As Action)
+        MainWindow().Invoke(Work)
+    End Sub
+
+    ''' <summary>Runs Work on the program's thread, and Answer on the first modal window it opens.</summary>
+    Sub WithDialog(ByVal Work As Action, ByVal Answer As Action(Of Form))
+        OnUi(Sub()
+                 Dim Tick As New System.Windows.Forms.Timer With {.Interval = 100}
+                 AddHandler Tick.Tick, Sub()
+                                           Dim Dialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(F) F.Modal)
+                                           If Dialog Is Nothing Then Exit Sub
+                                           Tick.Stop()
+                                           Answer(Dialog)
+                                       End Sub
+                 Tick.Start()
+                 Work()
+                 Tick.Dispose()
+             End Sub)
+    End Sub
+
+    ''' <summary>Answers a file dialog as a user does: types the file name and presses Save or Open;
+    ''' Nothing presses Cancel.</summary>
+    Function FileAnswer(ByVal FileName As String) As Action(Of Form)
+        Return Sub(Dialog)
+                   If FileName Is Nothing Then
+                       CType(Dialog.CancelButton, Button).PerformClick()
+                   Else
+                       AllControls(Dialog).OfType(Of ComboBox)().First(Function(C) C.DropDownStyle = ComboBoxStyle.DropDown).Text = FileName
+                       CType(Dialog.AcceptButton, Button).PerformClick()
+                   End If
+               End Sub
+    End Function
+
+    Function AllControls(ByVal Parent As Control) As List(Of Control)
+        Dim Found As New List(Of Control)
+        For Each Child As Control In Parent.Controls
+            Found.Add(Child)
+            Found.AddRange(AllControls(Child))
+        Next
+        Return Found
+    End Function
+
+    ''' <summary>A file name in a fresh folder of its own.</summary>
+    Function TempFile(ByVal Name As String) As String
+        Dim Folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(Folder)
+        Return Path.Combine(Folder, Name)
+    End Function
+End Module
