@@ -1131,8 +1131,8 @@ Switcheroo:
     End Sub
 
     Private Sub TabControl1_TabIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) _
-     Handles TabControl1.TabIndexChanged
-        If TabControl1.TabIndex = 1 Then
+     Handles TabControl1.SelectedIndexChanged
+        If TabControl1.SelectedIndex = 1 Then
             ReportLogicFrequency()
         End If
 

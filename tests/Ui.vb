@@ -16,6 +16,17 @@ Module Ui
                 Starter.IsBackground = True
                 Starter.SetApartmentState(ApartmentState.STA)
                 Starter.Start()
+                ' Before the tests' domain goes, the windows go, without closing (which ends the
+                ' process) and so that the program's thread is not aborted in the middle of its loop.
+                AddHandler AppDomain.CurrentDomain.DomainUnload,
+                    Sub()
+                        Program.BeginInvoke(Sub()
+                                                For Each Window As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                                    Window.Dispose()
+                                                Next
+                                            End Sub)
+                        Starter.Join(10000)
+                    End Sub
                 Do Until Application.OpenForms.Count > 0 AndAlso Application.OpenForms(0).IsHandleCreated
                     Thread.Sleep(50)
                 Loop
