@@ -22,7 +22,11 @@ Namespace ScreenShot
         ''' Saves the whole window of this program's form whose handle is given.
         ''' </summary>
         Public Sub CaptureWindowToFile(ByVal handle As IntPtr, ByVal filename As String, ByVal format As ImageFormat)
-            Dim Bounds As Rectangle = Control.FromHandle(handle).Bounds
+            Dim Window As Control = Control.FromHandle(handle)
+            ' A dialog closed just before may still cover the window on the screen: draw it again first.
+            Window.Refresh()
+            Application.DoEvents()
+            Dim Bounds As Rectangle = Window.Bounds
             Using Shot As Bitmap = CaptureDeskTopRectangle(Bounds, Bounds.Width, Bounds.Height)
                 Shot.Save(filename, format)
             End Using

@@ -225,7 +225,7 @@ RetrieveLogicFile_ERROR:
             Dim Row As Integer
             For n = 1 To nMoveLogics
                 Row = n - 1
-                .Rows(Row).Cells(0).Value = True
+                .Rows(Row).Cells(0).Value = MoveLogic(n).Valid
                 .Rows(Row).Cells(1).Value = MoveLogic(n).Description
                 .Rows(Row).Cells(2).Value = MoveLogic(n).fOtg
                 .Rows(Row).Cells(3).Value = MoveLogic(n).fUtg
@@ -233,7 +233,7 @@ RetrieveLogicFile_ERROR:
                 .Rows(Row).Cells(5).Value = MoveLogic(n).fUCum
                 .Rows(Row).Cells(6).Value = n 'The index number
                 .Rows(Row).Cells(7).Value = MoveLogic(n).Priority
-                .Rows(Row).Cells(8).Value = False  'break boolean
+                .Rows(Row).Cells(8).Value = MoveLogic(n).Break  'break boolean
                 .Rows(Row).HeaderCell.Value = CStr(MoveLogic(n).Priority)
                 .Rows(Row).Cells(1).Style.BackColor = MoveLogic(n).Color
             Next

@@ -526,7 +526,7 @@ Partial Public Class frmSolitaire
         Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileToolStripMenuItem})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
-        Me.MenuStrip1.Size = New System.Drawing.Size(1240, 24)
+        Me.MenuStrip1.Size = New System.Drawing.Size(1466, 24)
         '
         'FileToolStripMenuItem
         '
@@ -553,7 +553,7 @@ Partial Public Class frmSolitaire
         '
         Me.TabControl1.Location = New System.Drawing.Point(20, 66)
         Me.TabControl1.Name = "TabControl1"
-        Me.TabControl1.Size = New System.Drawing.Size(604, 530)
+        Me.TabControl1.Size = New System.Drawing.Size(830, 600)
         Me.TabControl1.Controls.Add(Me.TabPage1)
         Me.TabControl1.Controls.Add(Me.TabPage2)
         '
@@ -561,7 +561,7 @@ Partial Public Class frmSolitaire
         '
         Me.TabPage1.Location = New System.Drawing.Point(4, 22)
         Me.TabPage1.Name = "TabPage1"
-        Me.TabPage1.Size = New System.Drawing.Size(596, 504)
+        Me.TabPage1.Size = New System.Drawing.Size(822, 574)
         Me.TabPage1.Text = "Table"
         Me.TabPage1.Controls.Add(Me.Panel1)
         '
@@ -570,7 +570,7 @@ Partial Public Class frmSolitaire
         Me.Panel1.BackColor = System.Drawing.Color.DarkGreen
         Me.Panel1.Location = New System.Drawing.Point(0, 0)
         Me.Panel1.Name = "Panel1"
-        Me.Panel1.Size = New System.Drawing.Size(596, 504)
+        Me.Panel1.Size = New System.Drawing.Size(822, 574)
         Me.Panel1.Controls.Add(Me.TableLabel)
         Me.Panel1.Controls.Add(Me.PictureBox01)
         Me.Panel1.Controls.Add(Me.PictureBox02)
@@ -949,7 +949,7 @@ Partial Public Class frmSolitaire
         '
         Me.TabPage2.Location = New System.Drawing.Point(4, 22)
         Me.TabPage2.Name = "TabPage2"
-        Me.TabPage2.Size = New System.Drawing.Size(596, 504)
+        Me.TabPage2.Size = New System.Drawing.Size(822, 574)
         Me.TabPage2.Text = "Logic"
         Me.TabPage2.Controls.Add(Me.dgvLogic)
         Me.TabPage2.Controls.Add(Me.butMoveLogicUp)
@@ -966,7 +966,7 @@ Partial Public Class frmSolitaire
         Me.dgvLogic.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.Column1, Me.Column2, Me.Column3, Me.Column4, Me.Column5, Me.Used, Me.Index, Me.Priority, Me.Column6})
         Me.dgvLogic.Location = New System.Drawing.Point(6, 6)
         Me.dgvLogic.Name = "dgvLogic"
-        Me.dgvLogic.Size = New System.Drawing.Size(584, 380)
+        Me.dgvLogic.Size = New System.Drawing.Size(810, 450)
         '
         'Column1
         '
@@ -1006,58 +1006,58 @@ Partial Public Class frmSolitaire
         '
         'butMoveLogicUp
         '
-        Me.butMoveLogicUp.Location = New System.Drawing.Point(6, 392)
+        Me.butMoveLogicUp.Location = New System.Drawing.Point(6, 462)
         Me.butMoveLogicUp.Name = "butMoveLogicUp"
         Me.butMoveLogicUp.Size = New System.Drawing.Size(90, 23)
         Me.butMoveLogicUp.Text = "Move Up"
         '
         'butMoveLogicDown
         '
-        Me.butMoveLogicDown.Location = New System.Drawing.Point(102, 392)
+        Me.butMoveLogicDown.Location = New System.Drawing.Point(102, 462)
         Me.butMoveLogicDown.Name = "butMoveLogicDown"
         Me.butMoveLogicDown.Size = New System.Drawing.Size(90, 23)
         Me.butMoveLogicDown.Text = "Move Down"
         '
         'butSaveLogic
         '
-        Me.butSaveLogic.Location = New System.Drawing.Point(198, 392)
+        Me.butSaveLogic.Location = New System.Drawing.Point(198, 462)
         Me.butSaveLogic.Name = "butSaveLogic"
         Me.butSaveLogic.Size = New System.Drawing.Size(90, 23)
         Me.butSaveLogic.Text = "Save Logic"
         '
         'butLoadLogic
         '
-        Me.butLoadLogic.Location = New System.Drawing.Point(294, 392)
+        Me.butLoadLogic.Location = New System.Drawing.Point(294, 462)
         Me.butLoadLogic.Name = "butLoadLogic"
         Me.butLoadLogic.Size = New System.Drawing.Size(90, 23)
         Me.butLoadLogic.Text = "Load Logic"
         '
         'butReloadDefaultLogic
         '
-        Me.butReloadDefaultLogic.Location = New System.Drawing.Point(390, 392)
+        Me.butReloadDefaultLogic.Location = New System.Drawing.Point(390, 462)
         Me.butReloadDefaultLogic.Name = "butReloadDefaultLogic"
         Me.butReloadDefaultLogic.Size = New System.Drawing.Size(150, 23)
         Me.butReloadDefaultLogic.Text = "Reload Default Logic"
         '
         'chkOnlyBreakIftwo
         '
-        Me.chkOnlyBreakIftwo.Location = New System.Drawing.Point(6, 422)
+        Me.chkOnlyBreakIftwo.Location = New System.Drawing.Point(6, 492)
         Me.chkOnlyBreakIftwo.Name = "chkOnlyBreakIftwo"
         Me.chkOnlyBreakIftwo.Size = New System.Drawing.Size(400, 20)
         Me.chkOnlyBreakIftwo.Text = "Only break when the top two moves have the same priority"
         '
         'lblLogicFile
         '
-        Me.lblLogicFile.Location = New System.Drawing.Point(6, 446)
+        Me.lblLogicFile.Location = New System.Drawing.Point(6, 516)
         Me.lblLogicFile.Name = "lblLogicFile"
-        Me.lblLogicFile.Size = New System.Drawing.Size(584, 16)
+        Me.lblLogicFile.Size = New System.Drawing.Size(810, 16)
         Me.lblLogicFile.Text = ""
         '
         'GroupBox6
         '
-        Me.GroupBox6.Location = New System.Drawing.Point(6, 464)
+        Me.GroupBox6.Location = New System.Drawing.Point(6, 534)
         Me.GroupBox6.Name = "GroupBox6"
-        Me.GroupBox6.Size = New System.Drawing.Size(584, 36)
+        Me.GroupBox6.Size = New System.Drawing.Size(810, 36)
         Me.GroupBox6.Text = "Colours"
         Me.GroupBox6.Controls.Add(Me.Label1)
         Me.GroupBox6.Controls.Add(Me.butResetColors)
@@ -1071,42 +1071,42 @@ Partial Public Class frmSolitaire
         '
         'butResetColors
         '
-        Me.butResetColors.Location = New System.Drawing.Point(470, 9)
+        Me.butResetColors.Location = New System.Drawing.Point(696, 9)
         Me.butResetColors.Name = "butResetColors"
         Me.butResetColors.Size = New System.Drawing.Size(108, 23)
         Me.butResetColors.Text = "Reset Colours"
         '
         'butDeal
         '
-        Me.butDeal.Location = New System.Drawing.Point(20, 602)
+        Me.butDeal.Location = New System.Drawing.Point(20, 672)
         Me.butDeal.Name = "butDeal"
         Me.butDeal.Size = New System.Drawing.Size(112, 25)
         Me.butDeal.Text = "Deal"
         '
         'butNextMove
         '
-        Me.butNextMove.Location = New System.Drawing.Point(143, 602)
+        Me.butNextMove.Location = New System.Drawing.Point(143, 672)
         Me.butNextMove.Name = "butNextMove"
         Me.butNextMove.Size = New System.Drawing.Size(112, 25)
         Me.butNextMove.Text = "Next Move"
         '
         'butPlayToEnd
         '
-        Me.butPlayToEnd.Location = New System.Drawing.Point(266, 602)
+        Me.butPlayToEnd.Location = New System.Drawing.Point(266, 672)
         Me.butPlayToEnd.Name = "butPlayToEnd"
         Me.butPlayToEnd.Size = New System.Drawing.Size(112, 25)
         Me.butPlayToEnd.Text = "Play to End"
         '
         'butBackToDeal
         '
-        Me.butBackToDeal.Location = New System.Drawing.Point(389, 602)
+        Me.butBackToDeal.Location = New System.Drawing.Point(389, 672)
         Me.butBackToDeal.Name = "butBackToDeal"
         Me.butBackToDeal.Size = New System.Drawing.Size(112, 25)
         Me.butBackToDeal.Text = "Back to Deal"
         '
         'butPauseHere
         '
-        Me.butPauseHere.Location = New System.Drawing.Point(512, 602)
+        Me.butPauseHere.Location = New System.Drawing.Point(512, 672)
         Me.butPauseHere.Name = "butPauseHere"
         Me.butPauseHere.Size = New System.Drawing.Size(112, 25)
         Me.butPauseHere.Text = "Pause"
@@ -1116,27 +1116,27 @@ Partial Public Class frmSolitaire
         Me.txtPossibleMoves.Multiline = True
         Me.txtPossibleMoves.ReadOnly = True
         Me.txtPossibleMoves.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
-        Me.txtPossibleMoves.Location = New System.Drawing.Point(20, 634)
+        Me.txtPossibleMoves.Location = New System.Drawing.Point(20, 704)
         Me.txtPossibleMoves.Name = "txtPossibleMoves"
-        Me.txtPossibleMoves.Size = New System.Drawing.Size(604, 150)
+        Me.txtPossibleMoves.Size = New System.Drawing.Size(830, 150)
         '
         'butSaveTablePicture
         '
-        Me.butSaveTablePicture.Location = New System.Drawing.Point(20, 792)
+        Me.butSaveTablePicture.Location = New System.Drawing.Point(20, 862)
         Me.butSaveTablePicture.Name = "butSaveTablePicture"
         Me.butSaveTablePicture.Size = New System.Drawing.Size(150, 25)
         Me.butSaveTablePicture.Text = "Save Table Picture"
         '
         'butSaveFormPicture
         '
-        Me.butSaveFormPicture.Location = New System.Drawing.Point(176, 792)
+        Me.butSaveFormPicture.Location = New System.Drawing.Point(176, 862)
         Me.butSaveFormPicture.Name = "butSaveFormPicture"
         Me.butSaveFormPicture.Size = New System.Drawing.Size(150, 25)
         Me.butSaveFormPicture.Text = "Save Form Picture"
         '
         'GroupBox1
         '
-        Me.GroupBox1.Location = New System.Drawing.Point(634, 30)
+        Me.GroupBox1.Location = New System.Drawing.Point(860, 30)
         Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(120, 70)
         Me.GroupBox1.Text = "Draw"
@@ -1159,7 +1159,7 @@ Partial Public Class frmSolitaire
         '
         'GroupBox3
         '
-        Me.GroupBox3.Location = New System.Drawing.Point(764, 30)
+        Me.GroupBox3.Location = New System.Drawing.Point(990, 30)
         Me.GroupBox3.Name = "GroupBox3"
         Me.GroupBox3.Size = New System.Drawing.Size(130, 90)
         Me.GroupBox3.Text = "Times Around"
@@ -1190,7 +1190,7 @@ Partial Public Class frmSolitaire
         '
         'GroupBox2
         '
-        Me.GroupBox2.Location = New System.Drawing.Point(634, 122)
+        Me.GroupBox2.Location = New System.Drawing.Point(860, 122)
         Me.GroupBox2.Name = "GroupBox2"
         Me.GroupBox2.Size = New System.Drawing.Size(260, 70)
         Me.GroupBox2.Text = "Random Numbers"
@@ -1214,7 +1214,7 @@ Partial Public Class frmSolitaire
         '
         'GroupBox4
         '
-        Me.GroupBox4.Location = New System.Drawing.Point(634, 196)
+        Me.GroupBox4.Location = New System.Drawing.Point(860, 196)
         Me.GroupBox4.Name = "GroupBox4"
         Me.GroupBox4.Size = New System.Drawing.Size(260, 70)
         Me.GroupBox4.Text = "Equal Moves"
@@ -1238,7 +1238,7 @@ Partial Public Class frmSolitaire
         '
         'GroupBox5
         '
-        Me.GroupBox5.Location = New System.Drawing.Point(634, 270)
+        Me.GroupBox5.Location = New System.Drawing.Point(860, 270)
         Me.GroupBox5.Name = "GroupBox5"
         Me.GroupBox5.Size = New System.Drawing.Size(260, 178)
         Me.GroupBox5.Text = "Display"
@@ -1302,7 +1302,7 @@ Partial Public Class frmSolitaire
         '
         'GroupBox7
         '
-        Me.GroupBox7.Location = New System.Drawing.Point(634, 452)
+        Me.GroupBox7.Location = New System.Drawing.Point(860, 452)
         Me.GroupBox7.Name = "GroupBox7"
         Me.GroupBox7.Size = New System.Drawing.Size(260, 48)
         Me.GroupBox7.Text = "Aces Showing"
@@ -1325,35 +1325,35 @@ Partial Public Class frmSolitaire
         '
         'chkSequencedDeck
         '
-        Me.chkSequencedDeck.Location = New System.Drawing.Point(634, 506)
+        Me.chkSequencedDeck.Location = New System.Drawing.Point(860, 506)
         Me.chkSequencedDeck.Name = "chkSequencedDeck"
         Me.chkSequencedDeck.Size = New System.Drawing.Size(260, 20)
         Me.chkSequencedDeck.Text = "Sequenced deck"
         '
         'butRandomize
         '
-        Me.butRandomize.Location = New System.Drawing.Point(634, 530)
+        Me.butRandomize.Location = New System.Drawing.Point(860, 530)
         Me.butRandomize.Name = "butRandomize"
         Me.butRandomize.Size = New System.Drawing.Size(125, 25)
         Me.butRandomize.Text = "Randomize"
         '
         'butDefaultSequence
         '
-        Me.butDefaultSequence.Location = New System.Drawing.Point(769, 530)
+        Me.butDefaultSequence.Location = New System.Drawing.Point(995, 530)
         Me.butDefaultSequence.Name = "butDefaultSequence"
         Me.butDefaultSequence.Size = New System.Drawing.Size(125, 25)
         Me.butDefaultSequence.Text = "Default Sequence"
         '
         'lbl01
         '
-        Me.lbl01.Location = New System.Drawing.Point(634, 564)
+        Me.lbl01.Location = New System.Drawing.Point(860, 564)
         Me.lbl01.Name = "lbl01"
         Me.lbl01.Size = New System.Drawing.Size(260, 16)
         Me.lbl01.Text = "Animation"
         '
         'lbl06
         '
-        Me.lbl06.Location = New System.Drawing.Point(634, 584)
+        Me.lbl06.Location = New System.Drawing.Point(860, 584)
         Me.lbl06.Name = "lbl06"
         Me.lbl06.Size = New System.Drawing.Size(40, 16)
         Me.lbl06.Text = "Off"
@@ -1362,27 +1362,27 @@ Partial Public Class frmSolitaire
         '
         Me.tbAnimationSpeed.Maximum = 20
         Me.tbAnimationSpeed.Value = 10
-        Me.tbAnimationSpeed.Location = New System.Drawing.Point(674, 580)
+        Me.tbAnimationSpeed.Location = New System.Drawing.Point(900, 580)
         Me.tbAnimationSpeed.Name = "tbAnimationSpeed"
         Me.tbAnimationSpeed.Size = New System.Drawing.Size(180, 45)
         '
         'lbl07
         '
-        Me.lbl07.Location = New System.Drawing.Point(856, 584)
+        Me.lbl07.Location = New System.Drawing.Point(1082, 584)
         Me.lbl07.Name = "lbl07"
         Me.lbl07.Size = New System.Drawing.Size(38, 16)
         Me.lbl07.Text = "Slow"
         '
         'lbl04
         '
-        Me.lbl04.Location = New System.Drawing.Point(634, 628)
+        Me.lbl04.Location = New System.Drawing.Point(860, 628)
         Me.lbl04.Name = "lbl04"
         Me.lbl04.Size = New System.Drawing.Size(180, 16)
         Me.lbl04.Text = "Delay between moves"
         '
         'lbl03
         '
-        Me.lbl03.Location = New System.Drawing.Point(814, 628)
+        Me.lbl03.Location = New System.Drawing.Point(1040, 628)
         Me.lbl03.Name = "lbl03"
         Me.lbl03.Size = New System.Drawing.Size(80, 16)
         Me.lbl03.Text = "0.0 secs"
@@ -1393,7 +1393,7 @@ Partial Public Class frmSolitaire
         Me.tbDelayBetweenMoves.Maximum = 2000
         Me.tbDelayBetweenMoves.SmallChange = 100
         Me.tbDelayBetweenMoves.TickFrequency = 100
-        Me.tbDelayBetweenMoves.Location = New System.Drawing.Point(634, 646)
+        Me.tbDelayBetweenMoves.Location = New System.Drawing.Point(860, 646)
         Me.tbDelayBetweenMoves.Name = "tbDelayBetweenMoves"
         Me.tbDelayBetweenMoves.Size = New System.Drawing.Size(260, 45)
         '
@@ -1401,40 +1401,40 @@ Partial Public Class frmSolitaire
         '
         Me.NumericUpDown1.Maximum = New Decimal(New Integer() {10000000, 0, 0, 0})
         Me.NumericUpDown1.Value = New Decimal(New Integer() {1000, 0, 0, 0})
-        Me.NumericUpDown1.Location = New System.Drawing.Point(904, 32)
+        Me.NumericUpDown1.Location = New System.Drawing.Point(1130, 32)
         Me.NumericUpDown1.Name = "NumericUpDown1"
         Me.NumericUpDown1.Size = New System.Drawing.Size(90, 20)
         '
         'butMultiPlayGo
         '
-        Me.butMultiPlayGo.Location = New System.Drawing.Point(1000, 30)
+        Me.butMultiPlayGo.Location = New System.Drawing.Point(1226, 30)
         Me.butMultiPlayGo.Name = "butMultiPlayGo"
         Me.butMultiPlayGo.Size = New System.Drawing.Size(70, 25)
         Me.butMultiPlayGo.Text = "Play"
         '
         'butMultiPlayStop
         '
-        Me.butMultiPlayStop.Location = New System.Drawing.Point(1074, 30)
+        Me.butMultiPlayStop.Location = New System.Drawing.Point(1300, 30)
         Me.butMultiPlayStop.Name = "butMultiPlayStop"
         Me.butMultiPlayStop.Size = New System.Drawing.Size(70, 25)
         Me.butMultiPlayStop.Text = "Stop"
         '
         'butResetCounters
         '
-        Me.butResetCounters.Location = New System.Drawing.Point(1140, 30)
+        Me.butResetCounters.Location = New System.Drawing.Point(1366, 30)
         Me.butResetCounters.Name = "butResetCounters"
         Me.butResetCounters.Size = New System.Drawing.Size(96, 25)
         Me.butResetCounters.Text = "Reset Counters"
         '
         'ProgressBar1
         '
-        Me.ProgressBar1.Location = New System.Drawing.Point(904, 62)
+        Me.ProgressBar1.Location = New System.Drawing.Point(1130, 62)
         Me.ProgressBar1.Name = "ProgressBar1"
         Me.ProgressBar1.Size = New System.Drawing.Size(332, 18)
         '
         'Label7
         '
-        Me.Label7.Location = New System.Drawing.Point(904, 88)
+        Me.Label7.Location = New System.Drawing.Point(1130, 88)
         Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(100, 16)
         Me.Label7.Text = "Elapsed:"
@@ -1442,13 +1442,13 @@ Partial Public Class frmSolitaire
         'Label5
         '
         Me.Label5.AutoSize = True
-        Me.Label5.Location = New System.Drawing.Point(1004, 88)
+        Me.Label5.Location = New System.Drawing.Point(1230, 88)
         Me.Label5.Name = "Label5"
         Me.Label5.Text = ""
         '
         'Label13
         '
-        Me.Label13.Location = New System.Drawing.Point(904, 108)
+        Me.Label13.Location = New System.Drawing.Point(1130, 108)
         Me.Label13.Name = "Label13"
         Me.Label13.Size = New System.Drawing.Size(100, 16)
         Me.Label13.Text = "Remaining:"
@@ -1456,13 +1456,13 @@ Partial Public Class frmSolitaire
         'Label22
         '
         Me.Label22.AutoSize = True
-        Me.Label22.Location = New System.Drawing.Point(1004, 108)
+        Me.Label22.Location = New System.Drawing.Point(1230, 108)
         Me.Label22.Name = "Label22"
         Me.Label22.Text = ""
         '
         'Label14
         '
-        Me.Label14.Location = New System.Drawing.Point(904, 128)
+        Me.Label14.Location = New System.Drawing.Point(1130, 128)
         Me.Label14.Name = "Label14"
         Me.Label14.Size = New System.Drawing.Size(100, 16)
         Me.Label14.Text = "Speed:"
@@ -1470,20 +1470,20 @@ Partial Public Class frmSolitaire
         'Label16
         '
         Me.Label16.AutoSize = True
-        Me.Label16.Location = New System.Drawing.Point(1004, 128)
+        Me.Label16.Location = New System.Drawing.Point(1230, 128)
         Me.Label16.Name = "Label16"
         Me.Label16.Text = ""
         '
         'Label32
         '
         Me.Label32.AutoSize = True
-        Me.Label32.Location = New System.Drawing.Point(1124, 128)
+        Me.Label32.Location = New System.Drawing.Point(1350, 128)
         Me.Label32.Name = "Label32"
         Me.Label32.Text = ""
         '
         'Label15
         '
-        Me.Label15.Location = New System.Drawing.Point(904, 148)
+        Me.Label15.Location = New System.Drawing.Point(1130, 148)
         Me.Label15.Name = "Label15"
         Me.Label15.Size = New System.Drawing.Size(100, 16)
         Me.Label15.Text = "Played:"
@@ -1491,13 +1491,13 @@ Partial Public Class frmSolitaire
         'Label8
         '
         Me.Label8.AutoSize = True
-        Me.Label8.Location = New System.Drawing.Point(1004, 148)
+        Me.Label8.Location = New System.Drawing.Point(1230, 148)
         Me.Label8.Name = "Label8"
         Me.Label8.Text = ""
         '
         'Label17
         '
-        Me.Label17.Location = New System.Drawing.Point(904, 168)
+        Me.Label17.Location = New System.Drawing.Point(1130, 168)
         Me.Label17.Name = "Label17"
         Me.Label17.Size = New System.Drawing.Size(100, 16)
         Me.Label17.Text = "Won:"
@@ -1505,13 +1505,13 @@ Partial Public Class frmSolitaire
         'Label11
         '
         Me.Label11.AutoSize = True
-        Me.Label11.Location = New System.Drawing.Point(1004, 168)
+        Me.Label11.Location = New System.Drawing.Point(1230, 168)
         Me.Label11.Name = "Label11"
         Me.Label11.Text = ""
         '
         'Label18
         '
-        Me.Label18.Location = New System.Drawing.Point(904, 188)
+        Me.Label18.Location = New System.Drawing.Point(1130, 188)
         Me.Label18.Name = "Label18"
         Me.Label18.Size = New System.Drawing.Size(100, 16)
         Me.Label18.Text = "Win rate:"
@@ -1519,13 +1519,13 @@ Partial Public Class frmSolitaire
         'Label6
         '
         Me.Label6.AutoSize = True
-        Me.Label6.Location = New System.Drawing.Point(1004, 188)
+        Me.Label6.Location = New System.Drawing.Point(1230, 188)
         Me.Label6.Name = "Label6"
         Me.Label6.Text = ""
         '
         'Label20
         '
-        Me.Label20.Location = New System.Drawing.Point(904, 208)
+        Me.Label20.Location = New System.Drawing.Point(1130, 208)
         Me.Label20.Name = "Label20"
         Me.Label20.Size = New System.Drawing.Size(100, 16)
         Me.Label20.Text = "Gambled:"
@@ -1533,13 +1533,13 @@ Partial Public Class frmSolitaire
         'Label9
         '
         Me.Label9.AutoSize = True
-        Me.Label9.Location = New System.Drawing.Point(1004, 208)
+        Me.Label9.Location = New System.Drawing.Point(1230, 208)
         Me.Label9.Name = "Label9"
         Me.Label9.Text = ""
         '
         'Label23
         '
-        Me.Label23.Location = New System.Drawing.Point(904, 228)
+        Me.Label23.Location = New System.Drawing.Point(1130, 228)
         Me.Label23.Name = "Label23"
         Me.Label23.Size = New System.Drawing.Size(100, 16)
         Me.Label23.Text = "Made:"
@@ -1547,13 +1547,13 @@ Partial Public Class frmSolitaire
         'Label10
         '
         Me.Label10.AutoSize = True
-        Me.Label10.Location = New System.Drawing.Point(1004, 228)
+        Me.Label10.Location = New System.Drawing.Point(1230, 228)
         Me.Label10.Name = "Label10"
         Me.Label10.Text = ""
         '
         'Label24
         '
-        Me.Label24.Location = New System.Drawing.Point(904, 248)
+        Me.Label24.Location = New System.Drawing.Point(1130, 248)
         Me.Label24.Name = "Label24"
         Me.Label24.Size = New System.Drawing.Size(100, 16)
         Me.Label24.Text = "Net:"
@@ -1561,13 +1561,13 @@ Partial Public Class frmSolitaire
         'Label12
         '
         Me.Label12.AutoSize = True
-        Me.Label12.Location = New System.Drawing.Point(1004, 248)
+        Me.Label12.Location = New System.Drawing.Point(1230, 248)
         Me.Label12.Name = "Label12"
         Me.Label12.Text = ""
         '
         'Label28
         '
-        Me.Label28.Location = New System.Drawing.Point(904, 268)
+        Me.Label28.Location = New System.Drawing.Point(1130, 268)
         Me.Label28.Name = "Label28"
         Me.Label28.Size = New System.Drawing.Size(100, 16)
         Me.Label28.Text = "No moves:"
@@ -1575,20 +1575,20 @@ Partial Public Class frmSolitaire
         'Label19
         '
         Me.Label19.AutoSize = True
-        Me.Label19.Location = New System.Drawing.Point(1004, 268)
+        Me.Label19.Location = New System.Drawing.Point(1230, 268)
         Me.Label19.Name = "Label19"
         Me.Label19.Text = ""
         '
         'Label26
         '
         Me.Label26.AutoSize = True
-        Me.Label26.Location = New System.Drawing.Point(1124, 268)
+        Me.Label26.Location = New System.Drawing.Point(1350, 268)
         Me.Label26.Name = "Label26"
         Me.Label26.Text = ""
         '
         'Label33
         '
-        Me.Label33.Location = New System.Drawing.Point(904, 288)
+        Me.Label33.Location = New System.Drawing.Point(1130, 288)
         Me.Label33.Name = "Label33"
         Me.Label33.Size = New System.Drawing.Size(100, 16)
         Me.Label33.Text = "No aces:"
@@ -1596,20 +1596,20 @@ Partial Public Class frmSolitaire
         'Label21
         '
         Me.Label21.AutoSize = True
-        Me.Label21.Location = New System.Drawing.Point(1004, 288)
+        Me.Label21.Location = New System.Drawing.Point(1230, 288)
         Me.Label21.Name = "Label21"
         Me.Label21.Text = ""
         '
         'Label27
         '
         Me.Label27.AutoSize = True
-        Me.Label27.Location = New System.Drawing.Point(1124, 288)
+        Me.Label27.Location = New System.Drawing.Point(1350, 288)
         Me.Label27.Name = "Label27"
         Me.Label27.Text = ""
         '
         'Label34
         '
-        Me.Label34.Location = New System.Drawing.Point(904, 308)
+        Me.Label34.Location = New System.Drawing.Point(1130, 308)
         Me.Label34.Name = "Label34"
         Me.Label34.Size = New System.Drawing.Size(100, 16)
         Me.Label34.Text = "All one colour:"
@@ -1617,20 +1617,20 @@ Partial Public Class frmSolitaire
         'Label25
         '
         Me.Label25.AutoSize = True
-        Me.Label25.Location = New System.Drawing.Point(1004, 308)
+        Me.Label25.Location = New System.Drawing.Point(1230, 308)
         Me.Label25.Name = "Label25"
         Me.Label25.Text = ""
         '
         'Label29
         '
         Me.Label29.AutoSize = True
-        Me.Label29.Location = New System.Drawing.Point(1124, 308)
+        Me.Label29.Location = New System.Drawing.Point(1350, 308)
         Me.Label29.Name = "Label29"
         Me.Label29.Text = ""
         '
         'Label35
         '
-        Me.Label35.Location = New System.Drawing.Point(904, 328)
+        Me.Label35.Location = New System.Drawing.Point(1130, 328)
         Me.Label35.Name = "Label35"
         Me.Label35.Size = New System.Drawing.Size(100, 16)
         Me.Label35.Text = "No move on deal:"
@@ -1638,20 +1638,20 @@ Partial Public Class frmSolitaire
         'Label30
         '
         Me.Label30.AutoSize = True
-        Me.Label30.Location = New System.Drawing.Point(1004, 328)
+        Me.Label30.Location = New System.Drawing.Point(1230, 328)
         Me.Label30.Name = "Label30"
         Me.Label30.Text = ""
         '
         'Label31
         '
         Me.Label31.AutoSize = True
-        Me.Label31.Location = New System.Drawing.Point(1124, 328)
+        Me.Label31.Location = New System.Drawing.Point(1350, 328)
         Me.Label31.Name = "Label31"
         Me.Label31.Text = ""
         '
         'Chart1
         '
-        Me.Chart1.Location = New System.Drawing.Point(904, 356)
+        Me.Chart1.Location = New System.Drawing.Point(1130, 356)
         Me.Chart1.Name = "Chart1"
         Me.Chart1.Size = New System.Drawing.Size(332, 300)
         Me.Chart1.ChartAreas.Add(ChartArea1)
@@ -1662,7 +1662,7 @@ Partial Public Class frmSolitaire
         '
         'frmSolitaire
         '
-        Me.ClientSize = New System.Drawing.Size(1240, 824)
+        Me.ClientSize = New System.Drawing.Size(1466, 894)
         Me.Controls.Add(Me.MenuStrip1)
         Me.Controls.Add(Me.TabControl1)
         Me.Controls.Add(Me.butDeal)

@@ -160,7 +160,7 @@ Public Class BatchTests
     Public Sub SavedResultsMatchTheCounters()
         Dim ResultsFile As String = TempFile("results.txt")
         OnUi(Sub() PlayBatch(W.optTurbo, 40))
-        WithDialog(Sub() W.SaveResultsToolStripMenuItem.PerformClick(), FileAnswer(ResultsFile))
+        WithDialog(Sub() OnUi(Sub() W.SaveResultsToolStripMenuItem.PerformClick()), FileAnswer(ResultsFile))
         Dim Lines() As String = File.ReadAllLines(ResultsFile)
         OnUi(Sub()
                  Assert.Contains("Draw Three, Three Times Around", Lines)

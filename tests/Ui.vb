@@ -7,6 +7,7 @@ Imports System.Threading
 Module Ui
     Private ReadOnly StartLock As New Object
     Private Program As frmSolitaire
+    Private Failure As Exception
 
     ''' <summary>The window that My.Application opened at the start.</summary>
     Function MainWindow() As frmSolitaire
@@ -28,9 +29,13 @@ Module Ui
                         Starter.Join(10000)
                     End Sub
                 Do Until Application.OpenForms.Count > 0 AndAlso Application.OpenForms(0).IsHandleCreated
+                    If Not Starter.IsAlive Then Throw New InvalidOperationException("the program did not start")
                     Thread.Sleep(50)
                 Loop
                 Program = Application.OpenForms(0)
+                ' An exception on the program's thread fails the test that waits on it, instead of
+                ' ending the program (and the test run) through the window's FormClosing.
+                Program.Invoke(Sub() AddHandler Application.ThreadException, Sub(Sender, E) Failure = E.Exception)
                 ' Load pumps messages once, so wait until the window shows, then a little more.
                 Do Until CBool(Program.Invoke(Function() Program.Visible))
                     Thread.Sleep(50)
@@ -55,27 +60,55 @@ Module Ui
     End Function
 
     Function OnUi(Of T)(ByVal Work As Func(Of T)) As T
-        Return CType(MainWindow().Invoke(Work), T)
+        Dim Result As T = CType(MainWindow().Invoke(Work), T)
+        If Failure IsNot Nothing Then
+            Dim Thrown As Exception = Failure
+            Failure = Nothing
+            Throw New Exception("thrown on the program's thread", Thrown)
+        End If
+        Return Result
     End Function
 
     Sub OnUi(ByVal Work As Action)
-        MainWindow().Invoke(Work)
+        OnUi(Function()
+                 Work()
+                 Return True
+             End Function)
     End Sub
 
-    ''' <summary>Runs Work on the program's thread, and Answer on the first modal window it opens.</summary>
+    ''' <summary>Runs Work, and Answer on the program's thread on the first modal window (a dialog)
+    ''' that opens; returns once the dialog is answered and the program has gone on.</summary>
     Sub WithDialog(ByVal Work As Action, ByVal Answer As Action(Of Form))
+        Dim Answered As Boolean
         OnUi(Sub()
                  Dim Tick As New System.Windows.Forms.Timer With {.Interval = 100}
                  AddHandler Tick.Tick, Sub()
                                            Dim Dialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(F) F.Modal)
                                            If Dialog Is Nothing Then Exit Sub
-                                           Tick.Stop()
+                                           Tick.Dispose()
                                            Answer(Dialog)
+                                           Answered = True
                                        End Sub
                  Tick.Start()
-                 Work()
-                 Tick.Dispose()
              End Sub)
+        Work()
+        Dim GiveUp As Date = Now.AddSeconds(20)
+        Do Until Answered OrElse Now > GiveUp
+            Thread.Sleep(50)
+        Loop
+        Assert.True(Answered, "no dialog opened")
+        OnUi(Sub() Application.DoEvents())
+    End Sub
+
+    ''' <summary>Clicks a control with a mouse button (1 left, 3 right) at a point, as a user does.</summary>
+    Sub ClickAt(ByVal Target As Control, ByVal Where As Point, ByVal Button As Integer)
+        Dim OnScreen As Point = OnUi(Function() Target.PointToScreen(Where))
+        Thread.Sleep(SystemInformation.DoubleClickTime)
+        Using Xdotool As Process = Process.Start("xdotool", "mousemove " & OnScreen.X & " " & OnScreen.Y & " click " & Button)
+            Xdotool.WaitForExit()
+        End Using
+        Thread.Sleep(300)
+        OnUi(Sub() Application.DoEvents())
     End Sub
 
     ''' <summary>Answers a file dialog as a user does: types the file name and presses Save or Open;

@@ -3,7 +3,7 @@
 cd "$(dirname "$0")" || exit 1
 dotnet build FastSolitaire.Tests.vbproj || exit 1
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
-xvfb-run -a -s "-screen 0 1280x1024x24" timeout 1800 mono "$runner" bin/Debug/net48/FastSolitaire.Tests.dll -parallel none -noshadow > test.log 2>&1
+xvfb-run -a -s "-screen 0 1600x1200x24" timeout 1800 mono "$runner" bin/Debug/net48/FastSolitaire.Tests.dll -parallel none -noshadow > test.log 2>&1
 status=$?
 cat test.log
 # The summary again as "N passed, N failed".
