@@ -852,6 +852,7 @@ CheckTableMoves:
     Public Function CanSplitToMoveToAcePile() As Boolean
         Dim i, j, J1, k, K1, Ci As Integer
         CanSplitToMoveToAcePile = False
+        If Not MoveLogic(17).Valid Then Exit Function
         For i = 1 To 4
             If Aces(i) = 0 Or Card(Aces(i)).Value <> i * 13 Then
                 J1 = Aces(i) + 1

@@ -103,6 +103,32 @@ Public Class GameTests
     End Sub
 
     <Fact>
+    Public Sub OnlyBreakIfTwoNeedsTheTopTwoMovesToShareAPriority()
+        OnUi(Sub()
+                 W.MoveLogic(13).Break = True
+                 W.chkOnlyBreakIftwo.Checked = True
+                 W.nPossibleMoves = 2
+                 W.PossibleMoves(1).LogicIndex = 13 : W.PossibleMoves(1).Priority = 13
+                 W.PossibleMoves(2).Priority = 14
+                 W.CheckForBreak()
+                 Assert.False(W.PauseHere)
+                 ' Sharing a priority, play pauses until Resume is pressed.
+                 W.PossibleMoves(2).Priority = 13
+                 Dim Paused As Boolean
+                 Dim Tick As New System.Windows.Forms.Timer With {.Interval = 50}
+                 AddHandler Tick.Tick, Sub()
+                                           Tick.Dispose()
+                                           Paused = W.PauseHere
+                                           W.butPauseHere.PerformClick()
+                                       End Sub
+                 Tick.Start()
+                 W.CheckForBreak()
+                 Assert.True(Paused)
+                 Assert.False(W.PauseHere)
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub BackToDealDealsTheSameDeckAgain()
         OnUi(Sub()
                  W.butDeal.PerformClick()

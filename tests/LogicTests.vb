@@ -37,6 +37,20 @@ Public Class LogicTests
         Assert.Contains("Can turn over stack card", Listed())
         ClickCell(8, 12)
         Assert.True(OnUi(Function() W.MoveLogic(13).Break))
+        ' The split rule too: 2 of Hearts over 3 of Clubs, which the Clubs pile (A, 2) wants.
+        ClickCell(0, 16)
+        OnUi(Sub()
+                 W.ResetArrays()
+                 W.Aces(1) = 2
+                 W.NTableVisible(1) = 2 : W.TableVisible(1, 1) = 3 : W.TableVisible(1, 2) = 28
+                 W.NTableVisible(2) = 1 : W.TableVisible(2, 1) = 42
+                 W.DeterminePossibleMoves()
+                 Assert.Equal(0, W.nPossibleMoves)
+                 W.MoveLogic(17).Valid = True
+                 W.DeterminePossibleMoves()
+                 Assert.Equal(1, W.nPossibleMoves)
+                 Assert.Equal(17, W.PossibleMoves(1).LogicIndex)
+             End Sub)
     End Sub
 
     <Fact>

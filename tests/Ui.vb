@@ -52,7 +52,7 @@ Module Ui
                         For Each Other As Form In Application.OpenForms
                             Other.Hide()
                         Next
-                        Dim Window As New frmSolitaire
+                        Dim Window As New frmSolitaire With {.StartPosition = FormStartPosition.Manual, .Location = Point.Empty}
                         Window.Show()
                         Window.tbAnimationSpeed.Value = 0
                         Return Window
