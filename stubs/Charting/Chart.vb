@@ -30,18 +30,14 @@ Namespace System.Windows.Forms.DataVisualization.Charting
 
             Dim XMin As Double = Area.AxisX.Minimum, XMax As Double = Area.AxisX.Maximum
             Dim YMin As Double = Area.AxisY.Minimum, YMax As Double = Area.AxisY.Maximum
-            If Double.IsNaN(XMin) Then XMin = 0
-            If Double.IsNaN(YMin) Then YMin = 0
-            If Double.IsNaN(XMax) Or Double.IsNaN(YMax) Then
-                Dim HighX As Double = XMin + 1, HighY As Double = YMin + 1
+            If Double.IsNaN(YMax) Then
+                ' Not set: the highest column.
+                YMax = YMin + 1
                 For Each S As Series In Series
                     For Each P As PointF In S.Points.Values
-                        HighX = Math.Max(HighX, P.X + 1)
-                        HighY = Math.Max(HighY, P.Y)
+                        YMax = Math.Max(YMax, P.Y)
                     Next
                 Next
-                If Double.IsNaN(XMax) Then XMax = HighX
-                If Double.IsNaN(YMax) Then YMax = HighY
             End If
 
             ' Columns, one slot per unit of X.
@@ -85,8 +81,8 @@ Namespace System.Windows.Forms.DataVisualization.Charting
     End Class
 
     Public Class Axis
-        ' NaN leaves the bound to be taken from the data, 0 the interval.
-        Public Minimum As Double = Double.NaN
+        ' A maximum of NaN is taken from the data, an interval of 0 from the range.
+        Public Minimum As Double
         Public Maximum As Double = Double.NaN
         Public Interval As Double
         Public Title As String = ""
