@@ -17,6 +17,7 @@ Public Sub ResetMT()
     mt(I) = 0
   Next I
   mti = 0
+  mtb = False
   mag01(0) = 0
   mag01(1) = &H0
   mag01(2) = &H0

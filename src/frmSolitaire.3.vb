@@ -842,7 +842,7 @@ CheckTableMoves:
                     If Not MoveLogic(7).Valid Then Continue For
                     IncrementPossibleMoves("Can move " & TextIt(n) & " to " & TextIt(j), n, A, MoveLogic(7).Priority)
                 End If
-            ElseIf Card(n).Value = 13 Then
+            ElseIf Card(n).Value = 13 And NTableHidden(A) = 0 Then
                 CanPossibleMovestackCard = True
                 If Not MoveLogic(6).Valid Then Continue For
                 IncrementPossibleMoves("Can move " & TextIt(n) & " to empty slot", n, A, MoveLogic(6).Priority)

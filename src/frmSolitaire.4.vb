@@ -19,7 +19,8 @@ Partial Public Class frmSolitaire
 
             If Aces(Idea) = 0 Then GoTo NextIdea
 
-            If Card(Aces(Idea)).Value >= Idea * 13 - 11 And Card(Aces(Idea)).Value <= Idea * 13 Then GoTo NextIdea
+            ' Only a pile from its two to its king (indices Idea * 13 - 11 to Idea * 13) can give a card back.
+            If Not (Aces(Idea) >= Idea * 13 - 11 And Aces(Idea) <= Idea * 13) Then GoTo NextIdea
 
             For iA = 1 To 7
                 If NTableVisible(iA) > 0 Then

@@ -294,9 +294,13 @@ Bye:    'oh-oh
 
         Dim str As New StreamReader(OpenFileDialog1.FileName)
 
+        'kept to be put back if the file can't be read
+        Dim KeptLogic() As MoveLogicStructure = CType(MoveLogic.Clone(), MoveLogicStructure())
+        Dim nKeptLogics As Integer = nMoveLogics
+
         ' The count comes from the file and MoveLogic is not resized here, so it must fit the
-        ' array's current upper bound. A larger count fails inside the loop, and the handler ends
-        ' the program.
+        ' array's current upper bound. A larger count fails inside the loop, and the handler puts
+        ' the table back as it was.
         nMoveLogics = CInt(str.ReadLine)
 
         For L2 = 1 To nMoveLogics
@@ -319,11 +323,10 @@ Bye:    'oh-oh
 
 Bye:    'oh-oh
 
-        ' After the message the reader is closed, and End then stops the whole application, not
-        ' just this load.
+        ' After the message the reader is closed and the table is put back as it was.
         MsgBox("Error reading '" & OpenFileDialog1.FileName & "' file")
         If str IsNot Nothing Then str.Close()
-        End
+        If KeptLogic IsNot Nothing Then MoveLogic = KeptLogic : nMoveLogics = nKeptLogics
 
     End Sub
 
@@ -488,7 +491,10 @@ Bye:    'oh-oh
         myGraphics.FillRectangle(myBrush, 0, 0, Panel1.Width, Panel1.Height)
         ' This draws straight onto the panel through CreateGraphics, so the gradient is lost the
         ' next time the panel repaints. It runs black at the top to green at the bottom.
-        Panel1.CreateGraphics.DrawImage(myBitMap, 0, 0)
+        Using PanelGraphics As Graphics = Panel1.CreateGraphics
+            PanelGraphics.DrawImage(myBitMap, 0, 0)
+        End Using
+        myGraphics.Dispose() : myBitMap.Dispose() : myBrush.Dispose()
 
     End Sub
 
@@ -507,6 +513,9 @@ Bye:    'oh-oh
             Case Windows.Forms.MouseButtons.Left
 
             Case Windows.Forms.MouseButtons.Right
+
+                'a header cell has no rule
+                If lRowIndex = -1 Or lColIndex = -1 Then Exit Sub
 
                 If ColorDialog1.ShowDialog() = Windows.Forms.DialogResult.Cancel Then Exit Sub
 
@@ -629,6 +638,7 @@ Bye:    'oh-oh
 
         'Set deck
         Dim str As New StreamReader(OpenFileDialog1.FileName)
+        Dim KeptDeck() As Integer = CType(Deck.Clone(), Integer())   'put back if the file can't be read
 
         For L4 = 1 To 52
 
@@ -636,7 +646,7 @@ Bye:    'oh-oh
             strline = CStr(str.ReadLine())
             ' Only the first two characters are read, so the card number must stay zero-padded to
             ' two digits, as the save writes it. A short or non-numeric line raises an error, and
-            ' the handler then ends the program.
+            ' the handler then puts the deck back as it was.
             Deck(L4) = CInt(Strings.Left(strline, 2))
 
         Next
@@ -671,7 +681,7 @@ Bye:    'oh-oh
 
         MsgBox("Error reading '" & OpenFileDialog1.FileName() & "' file")
         If str IsNot Nothing Then str.Close()
-        End
+        If KeptDeck IsNot Nothing Then Deck = KeptDeck
 
     End Sub
 

@@ -219,9 +219,9 @@ Module modColors
         If Sat < 0 Then Sat = 0
         Dim N As Long, G As Long, B As Long
         Dim CC As Color
-        ' Above 0.5 each channel is blended toward white, reaching white at Sat = 1; red 100 at
+        ' From 0.5 up each channel is blended toward white, reaching white at Sat = 1; red 100 at
         ' Sat 0.75 gives 177.5, rounded to 178.
-        If Sat > 0.5 Then
+        If Sat >= 0.5 Then
             N = (C.R + ((Sat - 0.5) / 0.5) * (255 - C.R))
             G = (C.G + ((Sat - 0.5) / 0.5) * (255 - C.G))
             B = (C.B + ((Sat - 0.5) / 0.5) * (255 - C.B))

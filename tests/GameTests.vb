@@ -164,6 +164,11 @@ Public Class GameTests
                      FirstDeals.Add(A)
                  Next
                  Assert.NotEqual(FirstDeals(0), FirstDeals(1))
+                 ' Reset, the twister starts again from its default seed, 5489, whose first number is 3499211612.
+                 init_genrand(1)
+                 genrand_int32()
+                 ResetMT()
+                 Assert.Equal(3499211612.0, genrand_int32())
              End Sub)
     End Sub
 
@@ -191,6 +196,14 @@ Public Class GameTests
         WithDialog(Sub() OnUi(Sub() W.LoadADeckToolStripMenuItem.PerformClick()), FileAnswer(DeckFile))
         OnUi(Sub()
                  Assert.Equal(Deck, W.Deck)
+                 Assert.Equal(Dealt, Table())
+             End Sub)
+        ' A file with a short or non-numeric line is refused after a message; the deck stays.
+        File.WriteAllLines(DeckFile, {"01 Ace of Clubs", "xx"})
+        WithDialog(Sub() OnUi(Sub() W.LoadADeckToolStripMenuItem.PerformClick()), FileAnswer(DeckFile), Sub(Message) Message.DialogResult = DialogResult.OK)
+        OnUi(Sub()
+                 Assert.Equal(Deck, W.Deck)
+                 W.butBackToDeal.PerformClick()
                  Assert.Equal(Dealt, Table())
              End Sub)
     End Sub
@@ -274,6 +287,19 @@ Public Class GameTests
                  W.CanMoveTableCardToAcePile()
                  Dim Offered = Enumerable.Range(1, W.nPossibleMoves).Select(Function(I) W.PossibleMoves(I).CardID & ">" & W.PossibleMoves(I).ColTo)
                  Assert.Equal({"27>-3", "2>-1"}, Offered)
+                 ' Any suit pile's top comes back onto the table for the stack's top to follow: 5 of
+                 ' Clubs onto 6 of Hearts for 4 of Diamonds, 5 of Diamonds onto 6 of Spades for 4 of Clubs.
+                 W.ResetArrays()
+                 W.Aces(1) = 5 : W.Aces(2) = 18
+                 W.NTableVisible(1) = 1 : W.TableVisible(1, 1) = 32
+                 W.NTableVisible(2) = 1 : W.TableVisible(2, 1) = 45
+                 W.nPossibleMoves = 0
+                 W.NStackVisible = 1
+                 For Each StackTop As Integer In {17, 4}
+                     W.StackVisible(1) = StackTop
+                     W.CanMoveBackAceCard()
+                 Next
+                 Assert.Equal({"5>1", "18>2"}, Enumerable.Range(1, W.nPossibleMoves).Select(Function(I) W.PossibleMoves(I).CardID & ">" & W.PossibleMoves(I).ColTo))
              End Sub)
     End Sub
 End Class

@@ -130,6 +130,15 @@ Public Class LogicTests
                  Assert.False(CBool(W.dgvLogic.Rows(6).Cells(0).Value), "the grid shows rule 7 switched off")
                  Assert.Equal(LogicFile, W.lblLogicFile.Text)
              End Sub)
+        ' A file with more rules than the table holds is refused after a message; the table stays.
+        File.WriteAllLines(LogicFile, {"19"}.Concat(Enumerable.Range(1, 19).SelectMany(Function(N) {CStr(N), "Rule " & N, "True"})))
+        WithDialog(Sub() OnUi(Sub() W.butLoadLogic.PerformClick()), FileAnswer(LogicFile), Sub(Message) Message.DialogResult = DialogResult.OK)
+        Assert.Equal(Moved, GridOrder())
+        OnUi(Sub()
+                 Assert.Equal(18, W.nMoveLogics)
+                 Assert.Equal(5, W.MoveLogic(4).Priority)
+                 Assert.False(W.MoveLogic(7).Valid)
+             End Sub)
     End Sub
 
     <Fact>
@@ -146,10 +155,11 @@ Public Class LogicTests
                      Assert.Equal(Rainbow, W.dgvLogic.Rows(N - 1).Cells(1).Style.BackColor)
                  Next
              End Sub)
-        ' The hue runs red, yellow, green, cyan, blue, magenta over the range; lightening moves
-        ' each channel 0.6 of the way to white.
+        ' The hue runs red, yellow, green, cyan, blue, magenta over the range; lightening by 0.8
+        ' moves each channel 0.6 of the way to white, and by 0.5 leaves it as it is.
         Assert.Equal(Color.FromArgb(255, 255, 255, 0), GetRainbow(3, 18))
         Assert.Equal(Color.FromArgb(255, 0, 255, 255), GetRainbow(9, 18))
         Assert.Equal(Color.FromArgb(255, 153, 255, 255), LightenUp(GetRainbow(9, 18), 0.8))
+        Assert.Equal(Color.FromArgb(255, 0, 255, 255), LightenUp(GetRainbow(9, 18), 0.5))
     End Sub
 End Class

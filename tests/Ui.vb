@@ -76,27 +76,28 @@ Module Ui
              End Function)
     End Sub
 
-    ''' <summary>Runs Work, and Answer on the program's thread on the first modal window (a dialog)
-    ''' that opens; returns once the dialog is answered and the program has gone on.</summary>
-    Sub WithDialog(ByVal Work As Action, ByVal Answer As Action(Of Form))
-        Dim Answered As Boolean
+    ''' <summary>Runs Work, and each Answer in turn on the program's thread on the next modal window
+    ''' (a dialog) that opens; returns once they are answered and the program has gone on.</summary>
+    Sub WithDialog(ByVal Work As Action, ByVal ParamArray Answers() As Action(Of Form))
+        Dim Answered As New List(Of Form), Done As Integer
         OnUi(Sub()
                  Dim Tick As New System.Windows.Forms.Timer With {.Interval = 100}
                  AddHandler Tick.Tick, Sub()
-                                           Dim Dialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(F) F.Modal)
+                                           Dim Dialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(F) F.Modal AndAlso Not Answered.Contains(F))
                                            If Dialog Is Nothing Then Exit Sub
-                                           Tick.Dispose()
-                                           Answer(Dialog)
-                                           Answered = True
+                                           Answered.Add(Dialog)
+                                           If Answered.Count = Answers.Length Then Tick.Dispose()
+                                           Answers(Answered.Count - 1)(Dialog)
+                                           Done = Answered.Count
                                        End Sub
                  Tick.Start()
              End Sub)
         Work()
         Dim GiveUp As Date = Now.AddSeconds(20)
-        Do Until Answered OrElse Now > GiveUp
+        Do Until Done = Answers.Length OrElse Now > GiveUp
             Thread.Sleep(50)
         Loop
-        Assert.True(Answered, "no dialog opened")
+        Assert.True(Done = Answers.Length, Done & " of " & Answers.Length & " dialogs answered")
         OnUi(Sub() Application.DoEvents())
     End Sub
 
