@@ -285,8 +285,8 @@ Public Class GameTests
                  W.NTableVisible(3) = 1 : W.TableVisible(3, 1) = 16
                  W.nPossibleMoves = 0
                  W.CanMoveTableCardToAcePile()
-                 Dim Offered = Enumerable.Range(1, W.nPossibleMoves).Select(Function(I) W.PossibleMoves(I).CardID & ">" & W.PossibleMoves(I).ColTo)
-                 Assert.Equal({"27>-3", "2>-1"}, Offered)
+                 Dim Offered As Func(Of String()) = Function() Enumerable.Range(1, W.nPossibleMoves).Select(Function(I) W.PossibleMoves(I).CardID & ">" & W.PossibleMoves(I).ColTo).ToArray()
+                 Assert.Equal({"27>-3", "2>-1"}, Offered())
                  ' Any suit pile's top comes back onto the table for the stack's top to follow: 5 of
                  ' Clubs onto 6 of Hearts for 4 of Diamonds, 5 of Diamonds onto 6 of Spades for 4 of Clubs.
                  W.ResetArrays()
@@ -299,7 +299,7 @@ Public Class GameTests
                      W.StackVisible(1) = StackTop
                      W.CanMoveBackAceCard()
                  Next
-                 Assert.Equal({"5>1", "18>2"}, Enumerable.Range(1, W.nPossibleMoves).Select(Function(I) W.PossibleMoves(I).CardID & ">" & W.PossibleMoves(I).ColTo))
+                 Assert.Equal({"5>1", "18>2"}, Offered())
              End Sub)
     End Sub
 End Class
