@@ -362,7 +362,7 @@ Bye:    'oh-oh
 
     End Sub
 
-    Private Sub ButPlayToEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butPlayToEnd.Click
+    Private Sub butPlayToEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butPlayToEnd.Click
 
         Dim LoopCounter As Long
 
@@ -498,7 +498,7 @@ Bye:    'oh-oh
 
     End Sub
 
-    Private Sub DGVlogic_CellMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvLogic.CellMouseClick
+    Private Sub dgvLogic_CellMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvLogic.CellMouseClick
 
         Dim lButton As MouseButtons
         Dim lRowIndex As Integer

@@ -160,22 +160,22 @@ Partial Public Class frmSolitaire
 #Region "Initialize"
 
     Public Sub InitializeCards()
-        Dim [iS] As Integer
+        Dim iSuit As Integer
         Dim iV As Integer
         Dim N As Integer
         N = 0
-        For [iS] = 1 To 4
+        For iSuit = 1 To 4
             For iV = 1 To 13
                 N += 1
                 With Card(N)
-                    .Suit = [iS]
+                    .Suit = iSuit
                     .Value = iV
                     ' Suits 1 and 4 get colour 0, matching IsItBlack, which treats indices 1-13
                     ' and 40-52 as black.
-                    If [iS] = 1 Or [iS] = 4 Then .Color = 0 Else .Color = 1
+                    If iSuit = 1 Or iSuit = 4 Then .Color = 0 Else .Color = 1
                 End With
             Next iV
-        Next [iS]
+        Next iSuit
     End Sub
 
     Public Sub InitializeLogic()
@@ -530,7 +530,7 @@ RetrieveLogicFile_ERROR:
                 ' The GoTo skips the waste and pile checks once the card is found here.
                 If TableVisible(J, k) = ToMove(1) Then
                     NTableVisible(J) = k - 1
-                    GoTo UpdateArraysAfterMove50Jump
+                    GoTo PlaceTheCards
                 End If
             Next k
         Next J
@@ -546,7 +546,7 @@ RetrieveLogicFile_ERROR:
             Next
         End If
 
-UpdateArraysAfterMove50Jump:
+PlaceTheCards:
         If Col > 0 Then
             'put the stuff on to the column
             For i = 1 To nToMove
@@ -786,25 +786,25 @@ UpdateArraysAfterMove50Jump:
         CanMoveTableCardToAcePile = False
         Call CheckIfNeedMoveForKing()
         For i = 1 To 7
-            If NTableVisible(i) = 0 Then GoTo Jump51
+            If NTableVisible(i) = 0 Then GoTo NextColumn
             X = TableVisible(i, NTableVisible(i))
             ' X is the exposed card. It goes up if it is an ace or the next index after its pile's
             ' top; for example, a pile top of 15 accepts 16.
             If Card(X).Value = 1 Or X = Aces(Card(X).Suit) + 1 Then
                 CanMoveTableCardToAcePile = True
                 If Card(X).Value = 1 Then
-                    If Not MoveLogic(2).Valid Then GoTo Jump51
+                    If Not MoveLogic(2).Valid Then GoTo NextColumn
                     MyPriority = MoveLogic(2).Priority
                 ElseIf NTableHidden(i) = 0 And NTableVisible(i) = 1 And Not NeedMoveForKing Then
-                    If Not MoveLogic(16).Valid Then GoTo Jump51
+                    If Not MoveLogic(16).Valid Then GoTo NextColumn
                     MyPriority = MoveLogic(16).Priority
                 Else
-                    If Not MoveLogic(11).Valid Then GoTo Jump51
+                    If Not MoveLogic(11).Valid Then GoTo NextColumn
                     MyPriority = MoveLogic(11).Priority
                 End If
                 IncrementPossibleMoves("Can move " & TextIt(X) & " to Ace pile", X, Card(X).Suit * -1, MyPriority)
             End If
-Jump51:
+NextColumn:
         Next i
     End Function
     Public Function CanPossibleMovestackCard() As Boolean

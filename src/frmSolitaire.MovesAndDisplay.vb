@@ -9,44 +9,44 @@ Partial Public Class frmSolitaire
 
         Dim iA As Integer
         Dim iB As Integer
-        Dim Idea As Integer
+        Dim iPile As Integer
 
         Dim bCanMoveBackAceCard As Boolean
 
         bCanMoveBackAceCard = False
 
-        For Idea = 1 To 4
+        For iPile = 1 To 4
 
-            If Aces(Idea) = 0 Then GoTo NextIdea
+            If Aces(iPile) = 0 Then GoTo NextPile
 
-            ' Only a pile from its two to its king (indices Idea * 13 - 11 to Idea * 13) can give a card back.
-            If Not (Aces(Idea) >= Idea * 13 - 11 And Aces(Idea) <= Idea * 13) Then GoTo NextIdea
+            ' Only a pile from its two to its king (indices iPile * 13 - 11 to iPile * 13) can give a card back.
+            If Not (Aces(iPile) >= iPile * 13 - 11 And Aces(iPile) <= iPile * 13) Then GoTo NextPile
 
             For iA = 1 To 7
                 If NTableVisible(iA) > 0 Then
                     ' Pulling the suit pile top back onto column iA pays only when another card
                     ' can follow it: the stack top, or the head of a column with hidden cards,
                     ' which then uncovers a face-down card.
-                    If isLegitTableMove(Aces(Idea), TableVisible(iA, NTableVisible(iA))) Then
+                    If isLegitTableMove(Aces(iPile), TableVisible(iA, NTableVisible(iA))) Then
                         If NStackVisible <> 0 Then
-                            If isLegitTableMove(StackVisible(NStackVisible), Aces(Idea)) Then
+                            If isLegitTableMove(StackVisible(NStackVisible), Aces(iPile)) Then
                                 bCanMoveBackAceCard = True
                                 If MoveLogic(8).Valid Then
-                                    IncrementPossibleMoves("Can move " + TextIt(Aces(Idea)) + " to " + TextIt(TableVisible(iA, NTableVisible(iA))) + " allowing " + TextIt(StackVisible(NStackVisible)) + " to move from stack", Aces(Idea), iA, MoveLogic(8).Priority)
+                                    IncrementPossibleMoves("Can move " + TextIt(Aces(iPile)) + " to " + TextIt(TableVisible(iA, NTableVisible(iA))) + " allowing " + TextIt(StackVisible(NStackVisible)) + " to move from stack", Aces(iPile), iA, MoveLogic(8).Priority)
                                     ' The follow-up targets column iA, because the card taken from
                                     ' the pile becomes its bottom visible card.
-                                    AddFollowUpMove("Must move " + TextIt(StackVisible(NStackVisible)) + " to " + TextIt(Aces(Idea)), StackVisible(NStackVisible), iA)
+                                    AddFollowUpMove("Must move " + TextIt(StackVisible(NStackVisible)) + " to " + TextIt(Aces(iPile)), StackVisible(NStackVisible), iA)
                                 End If
                             End If
                         End If
                         For iB = 1 To 7
                             If iB <> iA Then
                                 If NTableHidden(iB) <> 0 Then
-                                    If isLegitTableMove(TableVisible(iB, 1), Aces(Idea)) Then
+                                    If isLegitTableMove(TableVisible(iB, 1), Aces(iPile)) Then
                                         bCanMoveBackAceCard = True
                                         If MoveLogic(9).Valid Then
-                                            IncrementPossibleMoves("Can move " + TextIt(Aces(Idea)) + " to " + TextIt(TableVisible(iA, NTableVisible(iA))) + " allowing " + TextIt(TableVisible(iB, 1)) + " to move", Aces(Idea), iA, MoveLogic(9).Priority)
-                                            AddFollowUpMove("Must move " + TextIt(TableVisible(iB, 1)) + " to " + TextIt(Aces(Idea)), TableVisible(iB, 1), iA)
+                                            IncrementPossibleMoves("Can move " + TextIt(Aces(iPile)) + " to " + TextIt(TableVisible(iA, NTableVisible(iA))) + " allowing " + TextIt(TableVisible(iB, 1)) + " to move", Aces(iPile), iA, MoveLogic(9).Priority)
+                                            AddFollowUpMove("Must move " + TextIt(TableVisible(iB, 1)) + " to " + TextIt(Aces(iPile)), TableVisible(iB, 1), iA)
                                         End If
                                     End If
                                 End If
@@ -55,8 +55,8 @@ Partial Public Class frmSolitaire
                     End If
                 End If
             Next iA
-NextIdea:
-        Next Idea
+NextPile:
+        Next iPile
 
         CanMoveBackAceCard = bCanMoveBackAceCard
 
@@ -64,8 +64,8 @@ NextIdea:
 
     Public Function MoveTableCardToAcePileIfItAllowsADeckCardToGoToTheAcePile() As Boolean
 
-        Dim Iad As Integer
-        Dim IiNt As Integer
+        Dim iPile As Integer
+        Dim iCol As Integer
 
         Dim bMoveTableCardToAcePileIfItAllowsADeckCardToGoToTheAcePile As Boolean
 
@@ -74,24 +74,24 @@ NextIdea:
         ' Exit Function before any assignment leaves the result at its default, False.
         If Not MoveLogic(18).Valid Then Exit Function
 
-        For Iad = 1 To 4
+        For iPile = 1 To 4
             ' The cards of a suit hold consecutive indices, so a stack top equal to the pile top
             ' plus 2, same suit, sits two ranks above the pile. The table card one index below it
             ' is the rank that closes the gap. Example: pile top 3, stack top 5, table card 4.
-            If Aces(Iad) + 2 = StackVisible(NStackVisible) And Card(Aces(Iad)).Suit = Card(StackVisible(NStackVisible)).Suit Then
-                For IiNt = 1 To 7
-                    If NTableVisible(IiNt) > 0 Then
-                        If TableVisible(IiNt, NTableVisible(IiNt)) = StackVisible(NStackVisible) - 1 And Card(TableVisible(IiNt, NTableVisible(IiNt))).Suit = Card(StackVisible(NStackVisible)).Suit Then
+            If Aces(iPile) + 2 = StackVisible(NStackVisible) And Card(Aces(iPile)).Suit = Card(StackVisible(NStackVisible)).Suit Then
+                For iCol = 1 To 7
+                    If NTableVisible(iCol) > 0 Then
+                        If TableVisible(iCol, NTableVisible(iCol)) = StackVisible(NStackVisible) - 1 And Card(TableVisible(iCol, NTableVisible(iCol))).Suit = Card(StackVisible(NStackVisible)).Suit Then
                             bMoveTableCardToAcePileIfItAllowsADeckCardToGoToTheAcePile = True
-                            ' A negative ColTo (-Iad) marks suit pile Iad as the target, where a
+                            ' A negative ColTo (-iPile) marks suit pile iPile as the target, where a
                             ' positive ColTo is a table column.
-                            IncrementPossibleMoves("Can move " + TextIt(TableVisible(IiNt, NTableVisible(IiNt))) + " to Suit Pile allowing " + TextIt(StackVisible(NStackVisible)) + " to move to Suit Pile", TableVisible(IiNt, NTableVisible(IiNt)), Iad * -1, MoveLogic(18).Priority)
-                            AddFollowUpMove("Must move " + TextIt(StackVisible(NStackVisible)) + " to Suit Pile", StackVisible(NStackVisible), Iad * -1)
+                            IncrementPossibleMoves("Can move " + TextIt(TableVisible(iCol, NTableVisible(iCol))) + " to Suit Pile allowing " + TextIt(StackVisible(NStackVisible)) + " to move to Suit Pile", TableVisible(iCol, NTableVisible(iCol)), iPile * -1, MoveLogic(18).Priority)
+                            AddFollowUpMove("Must move " + TextIt(StackVisible(NStackVisible)) + " to Suit Pile", StackVisible(NStackVisible), iPile * -1)
                         End If
                     End If
-                Next IiNt
+                Next iCol
             End If
-        Next Iad
+        Next iPile
 
         MoveTableCardToAcePileIfItAllowsADeckCardToGoToTheAcePile = bMoveTableCardToAcePileIfItAllowsADeckCardToGoToTheAcePile
 
@@ -99,8 +99,8 @@ NextIdea:
 
     Public Sub CheckIfNeedMoveForKing()
 
-        Dim IiNt As Integer
-        Dim nAces As Integer
+        Dim I As Integer
+        Dim nSettledKings As Integer
 
         ' Cleared first, so every early exit leaves False.
         NeedMoveForKing = False
@@ -108,47 +108,47 @@ NextIdea:
         '  if there is a spot for a king, should activate moved logic #
 
         'first check if there is a spot on the table
-        For IiNt = 1 To 7
+        For I = 1 To 7
             ' An empty column already gives a king a place, so no move is needed for one and the
             ' flag stays False.
-            If NTableVisible(IiNt) = 0 And NTableHidden(IiNt) = 0 Then Exit Sub
-        Next IiNt
+            If NTableVisible(I) = 0 And NTableHidden(I) = 0 Then Exit Sub
+        Next I
 
         'Second, check if there is a spot in the ace pile
-        nAces = 0
+        nSettledKings = 0
         ' A king counts as settled when it is the base of a column with nothing hidden, or when
         ' its suit pile is complete. With all four settled, no king needs space.
-        For IiNt = 1 To 7
-            If Card(TableVisible(IiNt, 1)).Value = 13 And NTableHidden(IiNt) = 0 Then nAces = nAces + 1
+        For I = 1 To 7
+            If Card(TableVisible(I, 1)).Value = 13 And NTableHidden(I) = 0 Then nSettledKings = nSettledKings + 1
 
-        Next IiNt
-        For IiNt = 1 To 4
+        Next I
+        For I = 1 To 4
             ' Aces(I) equal to I*13 means the pile holds the last index of its block, the king.
-            If Aces(IiNt) = IiNt * 13 Then nAces = nAces + 1
-        Next IiNt
+            If Aces(I) = I * 13 Then nSettledKings = nSettledKings + 1
+        Next I
 
-        If nAces = 4 Then Exit Sub
+        If nSettledKings = 4 Then Exit Sub
 
         'check if can move king from stack
         If NStackVisible > 0 Then
             ' The flag is set when a king waits on the stack.
-            If Card(StackVisible(NStackVisible)).value = 13 Then
+            If Card(StackVisible(NStackVisible)).Value = 13 Then
                 NeedMoveForKing = True
                 Exit Sub
             End If
         End If
 
         'check if can move king from hidden
-        For IiNt = 2 To 7
+        For I = 2 To 7
             ' The flag is also set when a king heads a column with hidden cards, where moving it
             ' would uncover a card.
-            If NTableHidden(IiNt) > 0 Then
-                If Card(TableVisible(IiNt, 1)).Value = 13 Then
+            If NTableHidden(I) > 0 Then
+                If Card(TableVisible(I, 1)).Value = 13 Then
                     NeedMoveForKing = True
                     Exit Sub
                 End If
             End If
-        Next IiNt
+        Next I
 
     End Sub
 
@@ -367,7 +367,7 @@ Switcheroo:
         'this boolean function indicates whether a move of card A on top of card B
         'is legit according to the ace pile rules of solitaire
 
-        If Card(A).value = Card(B).value + 1 And Card(A).suit = Card(B).suit Then
+        If Card(A).Value = Card(B).Value + 1 And Card(A).Suit = Card(B).Suit Then
             isLegitAcePileMove = True
         Else
             isLegitAcePileMove = False
@@ -1131,7 +1131,7 @@ Switcheroo:
 
     End Sub
 
-    Private Sub TabControl1_TabIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) _
+    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) _
      Handles TabControl1.SelectedIndexChanged
         If TabControl1.SelectedIndex = 1 Then
             ReportLogicFrequency()

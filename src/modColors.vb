@@ -2,10 +2,10 @@ Module modColors
     Public Function OppositeColor1(ByVal C As Color) As Color
         ' Packs the channels as 0x00BBGGRR; inverting all bits turns each channel c into 255 - c,
         ' e.g. (10, 20, 30) becomes (245, 235, 225).
-        Dim Diff As Long = C.B * 256 * 256 + C.G * 256 + C.R
-        Dim Diff2 As Long = (Not Diff And &HFFFFFFFF)
+        Dim Packed As Long = C.B * 256 * 256 + C.G * 256 + C.R
+        Dim Inverted As Long = (Not Packed And &HFFFFFFFF)
         ' The masks and divisions pick the bytes back out, with the low byte as red.
-        OppositeColor1 = Color.FromArgb(255, Diff2 And &HFF&, (((Diff2 And &HFF00&)) \ 256), (((Diff2 And &HFF0000)) \ (256 * 256)))
+        OppositeColor1 = Color.FromArgb(255, Inverted And &HFF&, (((Inverted And &HFF00&)) \ 256), (((Inverted And &HFF0000)) \ (256 * 256)))
     End Function
 
     Public Function OppositeColor2(ByVal C As Color) As Color
@@ -217,21 +217,21 @@ Module modColors
     Public Function LightenUp(ByVal C As Color, ByVal Sat As Double) As Color
         If Sat > 1 Then Sat = 1
         If Sat < 0 Then Sat = 0
-        Dim N As Long, G As Long, B As Long
+        Dim R As Long, G As Long, B As Long
         Dim CC As Color
         ' From 0.5 up each channel is blended toward white, reaching white at Sat = 1; red 100 at
         ' Sat 0.75 gives 177.5, rounded to 178.
         If Sat >= 0.5 Then
-            N = (C.R + ((Sat - 0.5) / 0.5) * (255 - C.R))
+            R = (C.R + ((Sat - 0.5) / 0.5) * (255 - C.R))
             G = (C.G + ((Sat - 0.5) / 0.5) * (255 - C.G))
             B = (C.B + ((Sat - 0.5) / 0.5) * (255 - C.B))
         ElseIf Sat < 0.5 Then
-            N = C.R * Sat / 0.5
+            R = C.R * Sat / 0.5
             G = C.G * Sat / 0.5
             B = C.B * Sat / 0.5
 
         End If
-        CC = Color.FromArgb(255, CByte(N), CByte(G), CByte(B))
+        CC = Color.FromArgb(255, CByte(R), CByte(G), CByte(B))
         LightenUp = CC
         Exit Function
 
