@@ -223,7 +223,7 @@ Private Function uMult(ByVal x As Long, ByVal y As Long) As Long
   Dim Temp2 As Long: Temp2 = B * F + c * E + Temp1 \ k2_8
   Dim Temp3 As Long: Temp3 = A * F + B * E + c * D + Temp2 \ k2_8
   Dim Temp4 As Long: Temp4 = ((x \ k2_24) * F + A * E + B * D + c * (y \ k2_24)) Mod k2_8 + Temp3 \ k2_8
-  Dim Temp3Shl16OrTemp2 As Double: Temp3Shl16OrTemp2 = (Temp4 Mod k2_8) * 16777216# + (Temp3 Mod k2_8) * k2_16 + (Temp2 Mod k2_8) * k2_8 + Temp1 Mod k2_8
+  Dim Temp3Shl16OrTemp2 As Double: Temp3Shl16OrTemp2 = (Temp4 Mod k2_8) * k2_24 + (Temp3 Mod k2_8) * k2_16 + (Temp2 Mod k2_8) * k2_8 + Temp1 Mod k2_8
 
   If (Temp3Shl16OrTemp2 < k2_31Neg) Then
     uMult = k2_32 + Temp3Shl16OrTemp2

@@ -305,7 +305,7 @@ Bye:    'oh-oh
 
         For L2 = 1 To nMoveLogics
             MoveLogic(L2).Priority = CInt(str.ReadLine)
-            MoveLogic(L2).Description = CStr(str.ReadLine)
+            MoveLogic(L2).Description = str.ReadLine
             MoveLogic(L2).Valid = CBool(str.ReadLine)
         Next
 
@@ -564,10 +564,8 @@ Bye:    'oh-oh
 
     Public Sub InitializeRandomNumberGenerators()
 
-        Dim lVal As Double
-
         'reinitialize random numbers to default seed
-        lVal = Rnd(-1)                              'default seed for VB Rnd
+        Rnd(-1)                                     'default seed for VB Rnd
         Randomize(1)                                'default var in VB -- so get a known seed
         ResetMT()                                   'reinit MT random number generator
         init_genrand(1)                             'make sure seed = 1, default seed for vb rnd
@@ -643,7 +641,7 @@ Bye:    'oh-oh
         For L4 = 1 To 52
 
             'get the card
-            strline = CStr(str.ReadLine())
+            strline = str.ReadLine()
             ' Only the first two characters are read, so the card number must stay zero-padded to
             ' two digits, as the save writes it. A short or non-numeric line raises an error, and
             ' the handler then puts the deck back as it was.

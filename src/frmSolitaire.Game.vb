@@ -359,15 +359,13 @@ RetrieveLogicFile_ERROR:
         AllOneColor = CheckIfAllOneColor()
     End Sub
     Public Function CheckIfAllOneColor() As Boolean
-        Dim OneColorBool As Boolean = False
         ' Returns True only when the top waste card and all seven face-up column cards share a
         ' colour. The early exit leaves the default False.
         Dim First As Boolean = IsItBlack(StackVisible(NStackVisible))
         For j As Integer = 1 To 7
             If IsItBlack(TableVisible(j, 1)) <> First Then Exit Function
         Next
-        OneColorBool = True
-        Return OneColorBool
+        Return True
     End Function
     Public Function IsItBlack(ByVal J As Integer) As Boolean
         If J <= 13 Or J >= 40 Then

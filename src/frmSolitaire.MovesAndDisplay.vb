@@ -712,8 +712,8 @@ Switcheroo:
             nIncrements = System.Math.Round(Xdd / (21 - tbAnimationSpeed.Value))
 
             If nIncrements <> 0 Then
-                Xd = CDbl(Xnew - X) / nIncrements
-                Yd = CDbl(Ynew - Y) / nIncrements
+                Xd = (Xnew - X) / nIncrements
+                Yd = (Ynew - Y) / nIncrements
                 For I2 = 1 To nIncrements - 1
                     For I = 1 To nToMove
                         Temp.X = xOrig(I) + I2 * Xd

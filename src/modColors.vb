@@ -199,7 +199,6 @@ Module modColors
     End Function
 
     Public Function GetGradientColor(ByVal C1 As Color, ByVal C2 As Color, ByVal F As Double) As Color
-        Dim C As Color = Color.Magenta
         If F > 1 Then F = 1
         If F < 0 Then F = 0
 
@@ -209,16 +208,13 @@ Module modColors
         Dim Rloc As Long = (C1.R + F * (CLng(C2.R) - CLng(C1.R)))
         Dim Gloc As Long = (C1.G + F * (CLng(C2.G) - CLng(C1.G)))
         Dim Bloc As Long = (C1.B + F * (CLng(C2.B) - CLng(C1.B)))
-        C = Color.FromArgb(255, CByte(Rloc), CByte(Gloc), CByte(Bloc))
-
-        GetGradientColor = C
+        GetGradientColor = Color.FromArgb(255, CByte(Rloc), CByte(Gloc), CByte(Bloc))
     End Function
 
     Public Function LightenUp(ByVal C As Color, ByVal Sat As Double) As Color
         If Sat > 1 Then Sat = 1
         If Sat < 0 Then Sat = 0
         Dim R As Long, G As Long, B As Long
-        Dim CC As Color
         ' From 0.5 up each channel is blended toward white, reaching white at Sat = 1; red 100 at
         ' Sat 0.75 gives 177.5, rounded to 178.
         If Sat >= 0.5 Then
@@ -231,9 +227,7 @@ Module modColors
             B = C.B * Sat / 0.5
 
         End If
-        CC = Color.FromArgb(255, CByte(R), CByte(G), CByte(B))
-        LightenUp = CC
-        Exit Function
+        LightenUp = Color.FromArgb(255, CByte(R), CByte(G), CByte(B))
 
 
     End Function
